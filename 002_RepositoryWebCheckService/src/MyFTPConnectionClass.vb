@@ -115,16 +115,16 @@ Public Class MyFTPConnectionClass
         Dim driveletter As String 'drive 
         Dim strcurrentdirectory As String
         ' ================ set the current directory ===================
-        strcurrentdirectory = System.Reflection.Assembly.GetExecutingAssembly().Location
-        ' The whole path is lower-cased, so "C:\Svc\Repository_WebCheckService.exe" becomes
-        ' "c:\svc" and the drive "c". The working directory then points at the exe's folder, where
-        ' the relative "testftpconnection.txt" is read.
-        strcurrentdirectory = strcurrentdirectory.ToLower.Replace("\repository_webcheckservice.exe", "")
-        ' A path without ":\" gives IndexOf -1, and Substring then throws.
-        driveletter = strcurrentdirectory.Substring(0, strcurrentdirectory.IndexOf(":\"))
+        ' The working directory points at the exe's folder, where the relative
+        ' "testftpconnection.txt" is read.
+        strcurrentdirectory = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
-        ' The drive is changed before ChDir so the folder change applies to that drive.
-        ChDrive(driveletter)
+        ' Where the path has a drive ("C:\Svc" gives "C"), it is changed before ChDir so the
+        ' folder change applies to that drive.
+        If strcurrentdirectory.IndexOf(":\") <> -1 Then
+            driveletter = strcurrentdirectory.Substring(0, strcurrentdirectory.IndexOf(":\"))
+            ChDrive(driveletter)
+        End If
         ChDir(strcurrentdirectory)
 
         'If connection fails with UsePassive = True, try with False aka "normal mode"

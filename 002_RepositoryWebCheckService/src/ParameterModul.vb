@@ -31,6 +31,9 @@ Module ParameterModul
     Public MaintenanceHour As Integer = 23
     Public MaintenanceMinute As Integer = 0
     Public iterations As Integer = 0
+    ' The settings file that the tool saves and the service reads, and its password.
+    Public SettingsFileName As String = "RepositoryWebCheck.cfg"
+    Public SettingsPassword As String = "RepositoryWebCheckSettings"
     Public Sub showmessage(ByVal debugmessage As Boolean, ByVal msg As String)
 
         Dim subj As String = "FactotumNOW Web Check Notification"
