@@ -2,16 +2,7 @@ Imports Repository_WebCheckConfigTool
 Imports Repository_WebCheckService
 
 Public Class Form1Tests
-    Private folder As String
-
-    <SetUp> Public Sub MakeFolder()
-        folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(folder)
-    End Sub
-
-    <TearDown> Public Sub DropFolder()
-        Directory.Delete(folder, True)
-    End Sub
+    Inherits FolderTest
 
     ''' <summary>Fills every field of a shown Form1 with values that are no defaults.</summary>
     Friend Shared Sub FillFields(ByVal form As Form1)

@@ -2,16 +2,7 @@ Imports Repository_WebCheckConfigTool
 Imports Repository_WebCheckService
 
 Public Class ServiceTests
-    Private folder As String
-
-    <SetUp> Public Sub MakeFolder()
-        folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(folder)
-    End Sub
-
-    <TearDown> Public Sub DropFolder()
-        Directory.Delete(folder, True)
-    End Sub
+    Inherits FolderTest
 
     Private Class StartedService
         Inherits Service1
@@ -82,6 +73,7 @@ Public Class ServiceTests
         Assert.IsTrue(UnzipFileGZIP(target, Path.Combine(folder, "back.txt")))
         CollectionAssert.AreEqual(bytes, File.ReadAllBytes(Path.Combine(folder, "back.txt")))
         Assert.IsFalse(UnzipFileGZIP(source, Path.Combine(folder, "bad.txt")))
+        File.Delete(target)
     End Sub
 
     ' S5: ZipFileMS and ZipFile write archives that SharpZipLib opens; unzipfile and

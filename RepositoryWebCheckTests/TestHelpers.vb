@@ -26,3 +26,17 @@ Module TestHelpers
         Return texts
     End Function
 End Module
+
+''' <summary>A test with a new temporary folder of its own.</summary>
+Public MustInherit Class FolderTest
+    Protected folder As String
+
+    <SetUp> Public Sub MakeFolder()
+        folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+    End Sub
+
+    <TearDown> Public Sub DropFolder()
+        Directory.Delete(folder, True)
+    End Sub
+End Class
