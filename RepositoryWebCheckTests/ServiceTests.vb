@@ -61,7 +61,7 @@ Public Class ServiceTests
         Assert.AreEqual("Web Check Service: debug " & folder, LastEntry(EventlogMod))
     End Sub
 
-    ' S4: the gzip round trip, with the default target name built beside the source.
+    ' S4: the gzip round trip, with the default target name built as written.
     <Test> Public Sub GzipRoundTripWithTheDefaultName()
         Dim source As String = Path.Combine(folder, "data.txt")
         Dim bytes() As Byte = Enumerable.Range(0, 5000).Select(Function(i) CByte(i Mod 7)).ToArray()
