@@ -26,8 +26,8 @@ Public Class Form1Tests
         form.NumericUpDownMaintenanceMinute.Value = 30
     End Sub
 
-    ''' <summary>Clicks Browse and answers the folder dialog with OK; returns its description.</summary>
-    Private Function BrowseOK(ByVal form As Form1) As String
+    ''' <summary>Runs open and answers the folder dialog that it shows with OK; returns its description.</summary>
+    Private Function BrowseOK(ByVal open As Action) As String
         Dim shown As String = Nothing
         Dim ticker As New Timer With {.Interval = 100}
         AddHandler ticker.Tick, Sub()
@@ -40,18 +40,20 @@ Public Class Form1Tests
                                     Next
                                 End Sub
         ticker.Start()
-        form.ButtonBrowse.PerformClick()
+        open()
         Return shown
     End Function
 
-    ' T1, T2, T3: the defaults where there is no file; saved fields come back unchanged when the
-    ' folder dialog, opened at the folder, is answered with OK.
+    ' T1, T2, T3: the defaults where there is no file; a folder that can't be written is reported;
+    ' saved fields come back unchanged when the folder dialog, opened at the folder, is answered with OK.
     <Test> Public Sub SavedFieldsComeBackThroughTheFolderDialog()
         Dim saving As New Form1
         saving.Show()
         saving.TextBoxFolder.Text = folder
         FillFields(saving)
         saving.ButtonSave.PerformClick()
+        saving.TextBoxFolder.Text = Path.Combine(folder, "none")
+        StringAssert.Contains("could not be saved", Answering(AddressOf saving.ButtonSave.PerformClick).Single())
         saving.Close()
         Dim saved As String = File.ReadAllText(Path.Combine(folder, SettingsFileName))
         StringAssert.DoesNotContain("db.example", saved)
@@ -63,8 +65,11 @@ Public Class Form1Tests
         Assert.AreEqual(ReloadingTimeThorough, reading.NumericUpDownReloadingTimeThorough.Value)
         Assert.AreEqual(CompressionEnabled, reading.CheckBoxCompressionEnabled.Checked)
         reading.TextBoxFolder.Text = folder
-        Assert.AreEqual("Choose the folder that holds the settings file.", BrowseOK(reading))
+        Assert.AreEqual("Choose the folder that holds the settings file.", BrowseOK(AddressOf reading.ButtonBrowse.PerformClick))
         Assert.AreEqual(folder, reading.TextBoxFolder.Text)
+        ' A StartLocation that has no SpecialFolder of its own still opens.
+        Dim printers As New FolderDialog With {.Description = "Printers", .StartLocation = FolderDialog.FolderBrowserFolder.Printers}
+        Assert.AreEqual("Printers", BrowseOK(Sub() printers.ShowDialog()))
         Dim expected As New Form1
         expected.Show()
         FillFields(expected)

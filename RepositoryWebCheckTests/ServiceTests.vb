@@ -90,10 +90,15 @@ Public Class ServiceTests
                 Assert.AreEqual("data.bin", zip(0).Name)
             End Using
             Dim target As String = Path.Combine(folder, "out-" & archive)
+            ' A longer file of the same name is replaced whole.
+            Directory.CreateDirectory(target)
+            File.WriteAllBytes(Path.Combine(target, "data.bin"), New Byte(30000) {})
             ExtractArchive(Path.Combine(folder, archive), target)
             CollectionAssert.AreEqual(bytes, File.ReadAllBytes(Path.Combine(target, "data.bin")))
         Next
-        ' unzipfile writes the entry under its own name in the working folder.
+        ' unzipfile writes the entry to the given file, or under its own name in the working folder.
+        unzipfile(Path.Combine(folder, "ms.zip"), Path.Combine(folder, "dest.bin"))
+        CollectionAssert.AreEqual(bytes, File.ReadAllBytes(Path.Combine(folder, "dest.bin")))
         Dim keep As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(folder, "cwd")).FullName
         Try
@@ -121,7 +126,7 @@ Public Class ServiceTests
         Assert.Throws(Of IOException)(Sub() unzipfile(archive, ""))
     End Sub
 
-    ' S7: both parts' encrypt give the same bytes back, and not with the wrong password.
+    ' S7: both parts' encrypt give the same bytes back; the wrong password or a missing file fails.
     <Test> Public Sub EncryptRoundTripOnlyWithTheRightPassword()
         Dim source As String = Path.Combine(folder, "plain.txt")
         Dim bytes() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 256)).ToArray()
@@ -133,7 +138,8 @@ Public Class ServiceTests
         ' The tool decrypts what the service encrypted: the two share the settings file.
         tool.Decrypt_File("secret", Path.Combine(folder, "enc"), Path.Combine(folder, "back"))
         CollectionAssert.AreEqual(bytes, File.ReadAllBytes(Path.Combine(folder, "back")))
-        service.Decrypt_File("wrong", Path.Combine(folder, "enc"), Path.Combine(folder, "bad"))
-        CollectionAssert.AreNotEqual(bytes, File.ReadAllBytes(Path.Combine(folder, "bad")))
+        Assert.Throws(Of Security.Cryptography.CryptographicException)(Sub() service.Decrypt_File("wrong", Path.Combine(folder, "enc"), Path.Combine(folder, "bad")))
+        Assert.Throws(Of Security.Cryptography.CryptographicException)(Sub() tool.Decrypt_File("wrong", Path.Combine(folder, "enc"), Path.Combine(folder, "bad")))
+        Assert.Throws(Of FileNotFoundException)(Sub() service.Encrypt_File("secret", Path.Combine(folder, "none"), Path.Combine(folder, "enc")))
     End Sub
 End Class

@@ -150,8 +150,13 @@ Public Class FolderDialog
     Protected Sub InitializeDialog(ByVal fb As FolderBrowserDialog)
         ' The cast keeps the number as it is, so each FolderBrowserFolder member must carry
         ' the numeric value of the matching SpecialFolder. An unset StartLocation is 0, which
-        ' is Desktop.
-        fb.RootFolder = CType(StartLocation, Environment.SpecialFolder)
+        ' is Desktop. Printers, NetworkNeighborhood and NetAndDialUpConnections have no
+        ' SpecialFolder; they open at the Desktop, which holds them.
+        If [Enum].IsDefined(GetType(Environment.SpecialFolder), CInt(StartLocation)) Then
+            fb.RootFolder = CType(StartLocation, Environment.SpecialFolder)
+        Else
+            fb.RootFolder = Environment.SpecialFolder.Desktop
+        End If
         ' The dialog opens with this path preselected. It has to lie under RootFolder to be
         ' shown as selected.
         fb.SelectedPath = startdir

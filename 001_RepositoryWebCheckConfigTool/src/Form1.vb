@@ -32,8 +32,8 @@ Public Class Form1
         If File.Exists(settingsfile) Then
             Dim tempfile As String = Path.GetTempFileName()
             Dim myencrypt As New encrypt
-            myencrypt.Decrypt_File(SettingsPassword, settingsfile, tempfile)
             Try
+                myencrypt.Decrypt_File(SettingsPassword, settingsfile, tempfile)
                 Using reader As New StreamReader(tempfile)
                     myconfig = CType(New XmlSerializer(GetType(config)).Deserialize(reader), config)
                 End Using
@@ -89,7 +89,11 @@ Public Class Form1
             Call New XmlSerializer(GetType(config)).Serialize(writer, myconfig)
         End Using
         Dim myencrypt As New encrypt
-        myencrypt.Encrypt_File(SettingsPassword, tempfile, Path.Combine(TextBoxFolder.Text, SettingsFileName))
+        Try
+            myencrypt.Encrypt_File(SettingsPassword, tempfile, Path.Combine(TextBoxFolder.Text, SettingsFileName))
+        Catch ex As Exception
+            MsgBox("The settings file " & Path.Combine(TextBoxFolder.Text, SettingsFileName) & " could not be saved: " & ex.Message)
+        End Try
         File.Delete(tempfile)
     End Sub
 

@@ -13,9 +13,10 @@ Public Class encrypt
             in_fs = New FileStream(in_file, FileMode.Open, FileAccess.Read)
             out_fs = New FileStream(out_file, FileMode.Create, FileAccess.Write)
         Catch ex As Exception
+            If in_fs IsNot Nothing Then in_fs.Close()
             in_fs = Nothing
             out_fs = Nothing
-            Exit Sub
+            Throw
         End Try
         Try
             ' Make the crypto service provider.
@@ -63,6 +64,7 @@ Public Class encrypt
         Catch ex As Exception
             in_fs.Close()
             out_fs.Close()
+            Throw
         End Try
         in_fs.Close()
         out_fs.Close()

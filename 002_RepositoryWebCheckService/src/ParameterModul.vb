@@ -228,25 +228,32 @@ Module ParameterModul
         theDirectory = System.IO.Path.GetDirectoryName(theEntry.Name)
         thefile = System.IO.Path.GetFileName(theEntry.Name)
         Dim data As Byte()
-        Dim streamWriter As FileStream
+        Dim streamWriter As FileStream = Nothing
         Dim size As Integer = 2048
         ReDim data(2048)
 
-        Dim target As String = EntryPath("", theEntry.Name)
+        Dim target As String = If(destfile = "", EntryPath("", theEntry.Name), destfile)
         If target Is Nothing Then
             s.Close()
             Throw New IOException("Archive entry points outside the target folder: " & theEntry.Name)
         End If
 
-        streamWriter = System.IO.File.Create(target)
-        Do
-            size = s.Read(data, 0, data.Length)
-            If size > 0 Then
-                streamWriter.Write(data, 0, size)
-            Else
-                Exit Do
-            End If
-        Loop
+        Try
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(target)))
+            streamWriter = System.IO.File.Create(target)
+            Do
+                size = s.Read(data, 0, data.Length)
+                If size > 0 Then
+                    streamWriter.Write(data, 0, size)
+                Else
+                    Exit Do
+                End If
+            Loop
+        Catch
+            If streamWriter IsNot Nothing Then streamWriter.Close()
+            s.Close()
+            Throw
+        End Try
         streamWriter.Close()
 
         System.IO.File.SetCreationTime(target, theEntry.DateTime)
@@ -269,40 +276,46 @@ Module ParameterModul
         Dim zFilename As String
         Dim zipRead As New ZipInputStream( _
                 New FileStream(zipFilename, FileMode.Open, FileAccess.Read))
-        Dim zipEntry As ZipEntry = zipRead.GetNextEntry()
-        If Not System.IO.Directory.Exists(ExtractDir) Then
-            System.IO.Directory.CreateDirectory(ExtractDir)
-        End If
-        While zipEntry IsNot Nothing
-            Dim target As String = EntryPath(ExtractDir, zipEntry.Name)
-            If target Is Nothing Then
-                ' entry resolves outside the extraction folder; skip it
-            ElseIf zipEntry.IsDirectory Then
-                System.IO.Directory.CreateDirectory(target)
-            Else
-                Dim targetDir As String = System.IO.Path.GetDirectoryName(target)
-                If Not System.IO.Directory.Exists(targetDir) Then
-                    System.IO.Directory.CreateDirectory(targetDir)
-                End If
-                write = New FileStream(target, FileMode.OpenOrCreate, FileAccess.Write)
-                Dim data As Byte() = New Byte(4096) {}
-                Dim size As Integer = zipRead.Read(data, 0, 4096)
-                While size > 0
-                    write.Write(data, 0, size)
-                    size = zipRead.Read(data, 0, 4096)
-                End While
-                write.Close()
-                zFilename = target
-                Dim fi As New System.IO.FileInfo(zFilename)
-                fi.LastWriteTime = zipEntry.DateTime
-                fi.CreationTime = zipEntry.DateTime
+        Try
+            Dim zipEntry As ZipEntry = zipRead.GetNextEntry()
+            If Not System.IO.Directory.Exists(ExtractDir) Then
+                System.IO.Directory.CreateDirectory(ExtractDir)
             End If
-            Try
-                zipEntry = zipRead.GetNextEntry()
-            Catch
-                zipEntry = Nothing
-            End Try
-        End While
+            While zipEntry IsNot Nothing
+                Dim target As String = EntryPath(ExtractDir, zipEntry.Name)
+                If target Is Nothing Then
+                    ' entry resolves outside the extraction folder; skip it
+                ElseIf zipEntry.IsDirectory Then
+                    System.IO.Directory.CreateDirectory(target)
+                Else
+                    Dim targetDir As String = System.IO.Path.GetDirectoryName(target)
+                    If Not System.IO.Directory.Exists(targetDir) Then
+                        System.IO.Directory.CreateDirectory(targetDir)
+                    End If
+                    write = New FileStream(target, FileMode.Create, FileAccess.Write)
+                    Dim data As Byte() = New Byte(4096) {}
+                    Dim size As Integer = zipRead.Read(data, 0, 4096)
+                    While size > 0
+                        write.Write(data, 0, size)
+                        size = zipRead.Read(data, 0, 4096)
+                    End While
+                    write.Close()
+                    zFilename = target
+                    Dim fi As New System.IO.FileInfo(zFilename)
+                    fi.LastWriteTime = zipEntry.DateTime
+                    fi.CreationTime = zipEntry.DateTime
+                End If
+                Try
+                    zipEntry = zipRead.GetNextEntry()
+                Catch
+                    Throw
+                End Try
+            End While
+        Catch
+            zipRead.Close()
+            If write IsNot Nothing Then write.Close()
+            Throw
+        End Try
         If zipRead IsNot Nothing Then
             zipRead.Close()
         End If

@@ -14,9 +14,10 @@ Public Class encrypt
             out_fs = New FileStream( _
                 out_file, FileMode.Create, FileAccess.Write)
         Catch ex As Exception
+            If in_fs IsNot Nothing Then in_fs.Close()
             in_fs = Nothing
             out_fs = Nothing
-            Return
+            Throw
         End Try
 
         Try
@@ -66,7 +67,7 @@ Public Class encrypt
         Catch ex As Exception
             in_fs.Close()
             out_fs.Close()
-            Return
+            Throw
         End Try
 
         ' Close the files.
