@@ -44,7 +44,7 @@ Public Class Form1Tests
         Return shown
     End Function
 
-    ' T1, T2, T3: the defaults where there is no file; a folder that can't be written is reported;
+    ' The defaults where there is no file; a folder that can't be written is reported;
     ' saved fields come back unchanged when the folder dialog, opened at the folder, is answered with OK.
     <Test> Public Sub SavedFieldsComeBackThroughTheFolderDialog()
         Dim saving As New Form1

@@ -1,6 +1,6 @@
 Imports Repository_WebCheckService
 
-' S6 against the FTP server that .ci/run starts on 127.0.0.1, port 21, user webcheck.
+' Against the FTP server that .ci/run starts on 127.0.0.1, port 21, user webcheck.
 Public Class FtpTests
     Private Function Listing() As String
         Dim connection As New FTPClient.FTPConnection

@@ -3,7 +3,7 @@ Imports Repository_SyncLib
 Imports Repository_WebCheckConfigTool
 Imports Repository_WebCheckService
 
-' T4 to T7 against PostgreSQL's it-repository3 (user postgres, password postgres, on localhost),
+' Against PostgreSQL's it-repository3 (user postgres, password postgres, on localhost),
 ' with trial rows only, written for a host name of the test's own and removed again.
 Public Class LicenseTests
     Private host As String
@@ -60,7 +60,7 @@ Public Class LicenseTests
         Return dialog.ListView1.Items.Cast(Of ListViewItem)().Where(Function(item) item.Text.EndsWith(host)).Select(Function(item) item.Text & " | " & item.SubItems(1).Text).ToList()
     End Function
 
-    ' T4 and T7: step 1 lists the trial rows with their days left; Form1 waits hidden and
+    ' Step 1 lists the trial rows with their days left; Form1 waits hidden and
     ' disabled, and step 1's Cancel brings it back.
     <Test> Public Sub StepOneListsTheTrialsWithTheirDaysLeft()
         Dim dialog As Enter_License = OpenDialog("it-repository3")
@@ -73,13 +73,13 @@ Public Class LicenseTests
         Assert.IsFalse(dialog.Visible)
     End Sub
 
-    ' T4: a database that can't be reached gives its message.
+    ' A database that can't be reached gives its message.
     <Test> Public Sub ADatabaseThatCannotBeReachedGivesItsMessage()
         Dim texts As List(Of String) = Answering(Sub() OpenDialog("no-such-database"))
         StringAssert.Contains("no-such-database", texts.Single())
     End Sub
 
-    ' T5 and T7: a pick is needed; the company and e-mail checks; the request code holds key,
+    ' A pick is needed; the company and e-mail checks; the request code holds key,
     ' company, e-mail, host and count; No shows the manual-send text; Exit brings Form1 back.
     <Test> Public Sub TheRequestIsCheckedAndCoded()
         Dim dialog As Enter_License = OpenDialog("it-repository3")
@@ -110,7 +110,7 @@ Public Class LicenseTests
         Assert.IsFalse(dialog.Visible)
     End Sub
 
-    ' T6 and T7: a product key that is not the md5 of the serial is refused and changes nothing;
+    ' A product key that is not the md5 of the serial is refused and changes nothing;
     ' Reset clears step 3 and reloads step 1; step 3's Cancel brings Form1 back.
     <Test> Public Sub AWrongProductKeyIsRefusedAndResetClears()
         Dim dialog As Enter_License = OpenDialog("it-repository3")

@@ -14,7 +14,7 @@ Public Class ServiceTests
         End Sub
     End Class
 
-    ' S1: what Form1 saves beside the service's exe is what its start puts into the globals,
+    ' What Form1 saves beside the service's exe is what its start puts into the globals,
     ' and the start and stop are logged; without the file the globals stay and that is logged.
     <Test> Public Sub StartReadsTheSettingsThatForm1Saved()
         Dim exefolder As String = Path.GetDirectoryName(GetType(Service1).Assembly.Location)
@@ -47,7 +47,7 @@ Public Class ServiceTests
         Return log.Entries(log.Entries.Count - 1).Message
     End Function
 
-    ' S3: a message reaches the event log; a debug message only in DebugMode.
+    ' A message reaches the event log; a debug message only in DebugMode.
     <Test> Public Sub ShowmessageWritesToTheEventLogAndDebugOnlyInDebugMode()
         EventlogMod = New EventLog("Application", ".", "RepositoryWebCheckTests")
         DebugMode = False
@@ -61,7 +61,7 @@ Public Class ServiceTests
         Assert.AreEqual("Web Check Service: debug " & folder, LastEntry(EventlogMod))
     End Sub
 
-    ' S4: the gzip round trip, with the default target name built as written.
+    ' The gzip round trip, with the default target name built as written.
     <Test> Public Sub GzipRoundTripWithTheDefaultName()
         Dim source As String = Path.Combine(folder, "data.txt")
         Dim bytes() As Byte = Enumerable.Range(0, 5000).Select(Function(i) CByte(i Mod 7)).ToArray()
@@ -76,7 +76,7 @@ Public Class ServiceTests
         File.Delete(target)
     End Sub
 
-    ' S5: ZipFileMS and ZipFile write archives that SharpZipLib opens; unzipfile and
+    ' ZipFileMS and ZipFile write archives that SharpZipLib opens; unzipfile and
     ' ExtractArchive give the same bytes back.
     <Test> Public Sub ZipAndExtractGiveTheSameBytes()
         Dim source As String = Path.Combine(folder, "data.bin")
@@ -109,7 +109,7 @@ Public Class ServiceTests
         End Try
     End Sub
 
-    ' S5: an entry that points outside the target is refused by unzipfile and skipped by
+    ' An entry that points outside the target is refused by unzipfile and skipped by
     ' ExtractArchive, which still extracts the others.
     <Test> Public Sub EntriesOutsideTheTargetAreRefusedOrSkipped()
         Dim archive As String = Path.Combine(folder, "evil.zip")
@@ -126,7 +126,7 @@ Public Class ServiceTests
         Assert.Throws(Of IOException)(Sub() unzipfile(archive, ""))
     End Sub
 
-    ' S7: both parts' encrypt give the same bytes back; the wrong password or a missing file fails.
+    ' Both parts' encrypt give the same bytes back; the wrong password or a missing file fails.
     <Test> Public Sub EncryptRoundTripOnlyWithTheRightPassword()
         Dim source As String = Path.Combine(folder, "plain.txt")
         Dim bytes() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 256)).ToArray()
