@@ -273,7 +273,6 @@ Module ParameterModul
     Public Sub ExtractArchive(ByVal zipFilename As String, ByVal ExtractDir As String)
         Dim count As Integer = 1
         Dim write As FileStream = Nothing
-        Dim zFilename As String
         Dim zipRead As New ZipInputStream( _
                 New FileStream(zipFilename, FileMode.Open, FileAccess.Read))
         Try
@@ -300,16 +299,11 @@ Module ParameterModul
                         size = zipRead.Read(data, 0, 4096)
                     End While
                     write.Close()
-                    zFilename = target
-                    Dim fi As New System.IO.FileInfo(zFilename)
+                    Dim fi As New System.IO.FileInfo(target)
                     fi.LastWriteTime = zipEntry.DateTime
                     fi.CreationTime = zipEntry.DateTime
                 End If
-                Try
-                    zipEntry = zipRead.GetNextEntry()
-                Catch
-                    Throw
-                End Try
+                zipEntry = zipRead.GetNextEntry()
             End While
         Catch
             zipRead.Close()
