@@ -99,7 +99,7 @@ Module ParameterModul
     End Function
     Public Function UnzipFileGZIP(ByVal sZipFile As String, ByVal sDestFile As String) As Boolean
         Dim infile As System.IO.FileStream = Nothing
-        Dim infileConents As Byte()
+        Dim infileContents As Byte()
         Try
             If System.IO.File.Exists(sZipFile) Then
                 infile = New System.IO.FileStream(sZipFile, IO.FileMode.Open)
@@ -109,16 +109,16 @@ Module ParameterModul
                 Dim bytesRead As Integer = 0
                 Dim totalBytesRead As Integer = 0
                 Do
-                    ReDim Preserve infileConents(totalBytesRead + 100)
+                    ReDim Preserve infileContents(totalBytesRead + 100)
 
-                    Dim chunkSize As Integer = zipStream.Read(infileConents, bytesRead, 100)
+                    Dim chunkSize As Integer = zipStream.Read(infileContents, bytesRead, 100)
                     If chunkSize = 0 Then Exit Do
                     bytesRead += chunkSize
                     totalBytesRead += chunkSize
                 Loop
-                ReDim Preserve infileConents(totalBytesRead - 1)
+                ReDim Preserve infileContents(totalBytesRead - 1)
 
-                My.Computer.FileSystem.WriteAllBytes(sDestFile, infileConents, False)
+                My.Computer.FileSystem.WriteAllBytes(sDestFile, infileContents, False)
 
                 infile.Close()
                 zipStream.Close()
@@ -176,7 +176,7 @@ Module ParameterModul
 
         Dim nSizeRead As Integer 'No Of Bytes read
 
-        Dim ObjFIleInfo As New IO.FileInfo(strFileToZip)
+        Dim ObjFileInfo As New IO.FileInfo(strFileToZip)
 
         strmFileStream = New IO.FileStream(strFileToZip, IO.FileMode.Open, IO.FileAccess.Read)
 
@@ -184,11 +184,11 @@ Module ParameterModul
 
         strmZipOutputStream = New ZipOutputStream(strmFile)
 
-        strmZipOutputZipEntry = New ZipEntry(ObjFIleInfo.Name)
+        strmZipOutputZipEntry = New ZipEntry(ObjFileInfo.Name)
 
-        strmZipOutputZipEntry.DateTime = ObjFIleInfo.LastWriteTime
+        strmZipOutputZipEntry.DateTime = ObjFileInfo.LastWriteTime
 
-        strmZipOutputZipEntry.ExternalFileAttributes = ObjFIleInfo.Attributes
+        strmZipOutputZipEntry.ExternalFileAttributes = ObjFileInfo.Attributes
 
         strmZipOutputStream.PutNextEntry(strmZipOutputZipEntry)
 
