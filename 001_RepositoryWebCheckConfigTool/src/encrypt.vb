@@ -14,8 +14,6 @@ Public Class encrypt
             out_fs = New FileStream(out_file, FileMode.Create, FileAccess.Write)
         Catch ex As Exception
             If in_fs IsNot Nothing Then in_fs.Close()
-            in_fs = Nothing
-            out_fs = Nothing
             Throw
         End Try
         Try

@@ -15,8 +15,6 @@ Public Class encrypt
                 out_file, FileMode.Create, FileAccess.Write)
         Catch ex As Exception
             If in_fs IsNot Nothing Then in_fs.Close()
-            in_fs = Nothing
-            out_fs = Nothing
             Throw
         End Try
 
@@ -40,16 +38,16 @@ Public Class encrypt
             Dim iv() As Byte = Nothing
             MakeKeyAndIV(password, key_size, block_size, key, iv)
 
-            ' Create the file encryptor.
-            Dim encryptor As ICryptoTransform
+            ' Create the file encryptor or decryptor.
+            Dim crypto_transform As ICryptoTransform
             If encrypt Then
-                encryptor = des.CreateEncryptor(key, iv)
+                crypto_transform = des.CreateEncryptor(key, iv)
             Else
-                encryptor = des.CreateDecryptor(key, iv)
+                crypto_transform = des.CreateDecryptor(key, iv)
             End If
 
-            Dim encryption_stream As New CryptoStream( _
-                out_fs, encryptor, CryptoStreamMode.Write)
+            Dim crypto_stream As New CryptoStream( _
+                out_fs, crypto_transform, CryptoStreamMode.Write)
 
             ' Read from the input file and write to
             ' the encrypted file.
@@ -58,12 +56,12 @@ Public Class encrypt
             Do
                 num_read = in_fs.Read(bytes_in, 0, 1024)
                 If num_read = 0 Then Exit Do
-                encryption_stream.Write(bytes_in, 0, num_read)
+                crypto_stream.Write(bytes_in, 0, num_read)
             Loop
 
             ' Close the output stream to flush its buffer
             ' into the file.
-            encryption_stream.Close()
+            crypto_stream.Close()
         Catch ex As Exception
             in_fs.Close()
             out_fs.Close()
@@ -81,12 +79,12 @@ Public Class encrypt
      ByRef key() As Byte, ByRef iv() As Byte)
 
         ' Convert the password into bytes and use them to make an RBG.
-        Dim pbkdf2 As New PasswordDeriveBytes( _
+        Dim pwd_bytes As New PasswordDeriveBytes( _
             password, Nothing, "SHA384", 1000)
 
         ' Extract the key and IV.
-        key = pbkdf2.GetBytes(key_size_bits \ 8)
-        iv = pbkdf2.GetBytes(block_size_bits \ 8)
+        key = pwd_bytes.GetBytes(key_size_bits \ 8)
+        iv = pwd_bytes.GetBytes(block_size_bits \ 8)
     End Sub
 
     Public Sub Encrypt_File(ByVal pwd As String, ByVal src As String, ByVal dest As String)
